@@ -231,11 +231,10 @@ Partial Public Class FormMEMORIALINCRA
         If NCD = 4 Then vss = Format(Abs(SEG), "00.0000")
         If NCD = 5 Then vss = Format(Abs(SEG), "00.00000")
         If NCD = 6 Then vss = Format(Abs(SEG), "00.000000")
-        ' Seconds rounding to "60" carry into minutes, then degrees. For example, 10.99999 with
-        ' NCD 0 gives 59.964 s, which formats as "60" and yields 11°00'00". The text must equal
-        ' "60" exactly, so this matches only when NCD is 0.
-        If vss = "60" Then
-            vss = "00"
+        ' Seconds rounding to 60 carry into minutes, then degrees. For example, 10.99999 with
+        ' NCD 0 gives 59.964 s, which formats as "60" and yields 11°00'00".
+        If Val(vss) = 60 Then
+            vss = Replace(vss, "60", "00", 1, 1)
             VMM = Format(Abs(MIN + 1), "00")
             If VMM = "60" Then
                 VMM = "00"

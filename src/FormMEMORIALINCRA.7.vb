@@ -8,18 +8,18 @@ Partial Public Class FormMEMORIALINCRA
         ' before any of them is called.
         FileOpen(2, XARQM, OpenMode.Input)
         X00 = LineInput(2)
-        ' "00**INCRA" must be tested before "00**" because "00**" is a prefix of it. Reordering
-        ' would send these files to LER_DADOSXXX.
+        ' "00**INCRA" and "00**GERAL" must be tested before "00**" because "00**" is a prefix of
+        ' them. Reordering would send these files to LER_DADOSXXX.
         If Mid(X00, 1, 9) = "00**INCRA" Then
             Call LER_DADOSX00()
+        ElseIf Mid(X00, 1, 9) = "00**GERAL" Then
+            MsgBox("*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")
         ElseIf Mid(X00, 1, 4) = "00-*" Then
             Call LER_DADOSX00()
         ElseIf Mid(X00, 1, 4) = "00**" Then
             Call LER_DADOSXXX()
         ElseIf Mid(X00, 1, 3) = "01-" Then
             Call LER_DADOSXVV()
-        ElseIf Mid(X00, 1, 3) = "00**GERAL" Then
-            MsgBox("*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")
         Else
             MsgBox("*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")
         End If
@@ -247,22 +247,22 @@ Partial Public Class FormMEMORIALINCRA
         NCDS = CInt(xx)
         TXTRESPONSAVEL.Text = Mid(X71, 4)
         TXTTITULO.Text = Mid(X72, 4)
-        ' "CFTA" must be tested before "CFT" because "CFT" is a prefix of it. Any other prefix
-        ' drops 3 characters and is shown as CREA.
+        ' The "73-" tag is dropped first. "CFTA" must be tested before "CFT" because "CFT" is a
+        ' prefix of it. Any other value is the number alone and is shown as CREA.
+        X73 = Mid(X73, 4)
         If Mid(X73, 1, 4) = "CFTA" Then
-            X73 = Mid(X73, 5)
             ComboBox2.Text = Mid(X73, 1, 4)
+            X73 = Mid(X73, 5)
         ElseIf Mid(X73, 1, 3) = "CFT" Then
-            X73 = Mid(X73, 4)
             ComboBox2.Text = Mid(X73, 1, 3)
+            X73 = Mid(X73, 4)
         ElseIf Mid(X73, 1, 3) = "CRT" Then
-            X73 = Mid(X73, 4)
             ComboBox2.Text = Mid(X73, 1, 3)
-        Else
             X73 = Mid(X73, 4)
+        Else
             ComboBox2.Text = "CREA"
         End If
-        ' TXTCREA receives the line with its leading tag removed.
+        ' TXTCREA receives the number without its tag and council prefix.
         TXTCREA.Text = X73
         TXTART.Text = Mid(X74, 4)
         ComboBox7.Text = XLDATUM(IDATUM)

@@ -250,17 +250,17 @@ Partial Public Class FormMEMORIALINCRA
         'ComboBox2
         '===========================================
 
+        X73 = Mid(X73, 4)
         If Mid(X73, 1, 4) = "CFTA" Then
-            X73 = Mid(X73, 5)
             ComboBox2.Text = Mid(X73, 1, 4)
+            X73 = Mid(X73, 5)
         ElseIf Mid(X73, 1, 3) = "CFT" Then
-            X73 = Mid(X73, 4)
             ComboBox2.Text = Mid(X73, 1, 3)
+            X73 = Mid(X73, 4)
         ElseIf Mid(X73, 1, 3) = "CRT" Then
-            X73 = Mid(X73, 4)
             ComboBox2.Text = Mid(X73, 1, 3)
-        Else
             X73 = Mid(X73, 4)
+        Else
             ComboBox2.Text = "CREA"
         End If
         '===========================================

@@ -23,6 +23,7 @@ Partial Public Class FormMEMORIALINCRA
         X06 = LineInput(2) '06-
         X07 = LineInput(2) '07-
 
+        TXTCODIGO.Text = Mid(X01, 4)
         TXTIMOVEL.Text = Mid(X02, 4)
         TXTPROPRIETARIO.Text = Mid(X03, 4)
         TXTMUNICIPIO.Text = Mid(X04, 4)
@@ -178,17 +179,17 @@ Partial Public Class FormMEMORIALINCRA
             TXTTITULO.Text = Mid(X72, 4)
 
             ' CFTA must be tested before CFT, because "CFT" is also a prefix of "CFTA".
+            X73 = Mid(X73, 4)
             If Mid(X73, 1, 4) = "CFTA" Then
-                X73 = Mid(X73, 5)
                 ComboBox2.Text = Mid(X73, 1, 4)
+                X73 = Mid(X73, 5)
             ElseIf Mid(X73, 1, 3) = "CFT" Then
-                X73 = Mid(X73, 4)
                 ComboBox2.Text = Mid(X73, 1, 3)
+                X73 = Mid(X73, 4)
             ElseIf Mid(X73, 1, 3) = "CRT" Then
-                X73 = Mid(X73, 4)
                 ComboBox2.Text = Mid(X73, 1, 3)
-            Else
                 X73 = Mid(X73, 4)
+            Else
                 ComboBox2.Text = "CREA"
             End If
 

@@ -21,11 +21,7 @@ Partial Public Class FormMEMORIALINCRA
     Friend WithEvents Panel11 As System.Windows.Forms.Panel
 #End Region
 
-    ''' <summary>
-    ''' This is an ordinary field, not a constant. It stays 0 until something assigns it, so any
-    ''' calculation that reads it earlier works with zero.
-    ''' </summary>
-    Private PI As Double
+    Private PI As Double = Math.PI
     ''' <summary>
     ''' Integer fields start at 0. An index that is read before it is set therefore points at the
     ''' first element rather than raising an error.
