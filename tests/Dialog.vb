@@ -101,6 +101,9 @@ Public Module Dialog
             Call New CMDMEMORIALINCRA().MEMORIALINCRA()
         Finally
             timer.Dispose()
+            For Each f As Form In seen
+                f.Dispose()
+            Next
             RemoveHandler Application.ThreadException, onError
         End Try
         If failure IsNot Nothing Then Throw New Exception("The dialog failed: " & failure.Message, failure)
