@@ -2,9 +2,9 @@
 ' required fields and compute the geodetic and local (SGL) values of every vertex.
 Public Class ActionTests
 
-    Private Shared Function Button(ByVal f As FormMEMORIALINCRA, ByVal name As String) As Button
-        Return CType(f.Controls(name), Button)
-    End Function
+    Private Shared Sub Click(ByVal f As FormMEMORIALINCRA, ByVal name As String)
+        CType(f.Controls.Find(name, True)(0), Button).PerformClick()
+    End Sub
 
     ' Degrees, minutes and seconds as the form writes them, e.g. 23°29'52,369" S.
     Private Shared Function Seconds(ByVal dms As String) As Double
@@ -25,7 +25,7 @@ Public Class ActionTests
         Reset("VXTIPO", 99)
         Run(Sub(f)
                 f.TXTIMOVEL.Text = "Sitio Alegre"
-                Button(f, name).PerformClick()
+                Click(f, name)
             End Sub)
         Assert.False(LeftOpen)
         Assert.Equal(tipo, Value("VXTIPO"))
@@ -42,7 +42,7 @@ Public Class ActionTests
     <InlineData("CMDIAG", 7)>
     Public Sub ACheckedActionWithTheFieldsFilledStoresItsTipoAndCloses(ByVal name As String, ByVal tipo As Integer)
         Reset(Survey())
-        Run(Sub(f) CType(f.Controls.Find(name, True)(0), Button).PerformClick())
+        Run(Sub(f) Click(f, name))
         Assert.False(LeftOpen)
         Assert.Equal(tipo, Value("VXTIPO"))
         ' Only the drawing and table actions compute the geodetic values.
