@@ -11,6 +11,7 @@ Public Class CMDMEMORIALINCRA
         K_MEMREG.Close()
         Dim F1 As New FormMEMORIALINCRA
         Application.ShowModalDialog(F1)
+        F1.Dispose()
     End Sub
 
 End Class

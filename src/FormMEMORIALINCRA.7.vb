@@ -24,6 +24,8 @@ Partial Public Class FormMEMORIALINCRA
             MsgBox("*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")
         End If
         FileClose(2)
+        If XSGL = 1 Then RB1.Checked = True
+        If XSGL = 2 Then RB2.Checked = True
     End Sub
 
     ''' <summary>

@@ -32,12 +32,14 @@ Public Class FileTests
         Run(Sub(f)
                 f.ComboBox2.Text = council
                 f.TXTCREA.Text = number
+                CType(f.Controls("RB2"), RadioButton).Checked = True
                 f.CMDSALVARDADOS.PerformClick()
             End Sub)
         Assert.Equal({path & " GRAVADADOS COM SUCESSO!"}, Messages)
         Dim lines() As String = IO.File.ReadAllLines(path, Encoding.Default)
         Assert.Equal("00**INCRA", lines(0))
         Assert.Equal(21 + 5 + 40, lines.Length)
+        Assert.Equal("19-2", lines(19))
         Assert.StartsWith("201;21-2;22-ABC-M-0002;23-100.004;", lines(22))
         Open(path,
              Sub(f)
@@ -48,6 +50,7 @@ Public Class FileTests
                      {f.ComboBox4.Text, f.ComboBox5.Text, f.ComboBox6.Text, f.ComboBox3.Text, f.ComboBox1.Text, f.ComboBox7.Text, f.ComboBox12.Text})
                  Assert.Equal({"Maria Souza", "Eng. Agrimensor", council, number, "ART-55"},
                      {f.TXTRESPONSAVEL.Text, f.TXTTITULO.Text, f.ComboBox2.Text, f.TXTCREA.Text, f.TXTART.Text})
+                 Assert.Equal({False, True}, {CType(f.Controls("RB1"), RadioButton).Checked, CType(f.Controls("RB2"), RadioButton).Checked})
                  Assert.Equal(5, f.LBPONTOS.Items.Count)
                  Assert.Contains("ABC-M-0002 | 100,004 | 360°00'00""| 300.000,000 |7.400.100,000", CStr(f.LBPONTOS.Items(1)))
              End Sub)
@@ -109,9 +112,10 @@ Public Class FileTests
              Sub(f)
                  Assert.Equal({"XYZW", "Sitio Novo", "Bauru", "39", "WGS-84", "CRT", "555", "ART-9"},
                      {f.TXTCODIGO.Text, f.TXTIMOVEL.Text, f.TXTMUNICIPIO.Text, f.ComboBox4.Text, f.ComboBox7.Text, f.ComboBox2.Text, f.TXTCREA.Text, f.TXTART.Text})
+                 Assert.Equal({True, False}, {CType(f.Controls("RB1"), RadioButton).Checked, CType(f.Controls("RB2"), RadioButton).Checked})
                  Assert.Equal(2, f.LBPONTOS.Items.Count)
              End Sub,
-             "X01", "PREV")
+             "X01", "PREV", "X19", 2)
         Assert.Empty(Messages)
     End Sub
 
