@@ -406,12 +406,12 @@ Partial Public Class FormMEMORIALINCRA
         LATGMS = VLACM
         LATGGRAUS = CStr(Abs(Fix(LATGMS)))
         LATGSEG = CStr(Abs(Fix((LATGMS - Fix(LATGMS)) * 60)))
-        LATGSEGDEC = Format(Abs(((LATGMS - Fix(LATGMS)) * 60 - Fix((LATGMS - Fix(LATGMS)) * 60)) * 60), "00.00000")
+        LATGSEGDEC = Replace(Format(Abs(((LATGMS - Fix(LATGMS)) * 60 - Fix((LATGMS - Fix(LATGMS)) * 60)) * 60), "00.00000"), ",", ".")
         'Redefini as variaveis
         A = LATGGRAUS
         B = LATGSEG.PadLeft(2, "0"c)
         C = Fix(Val(LATGSEGDEC)).ToString.PadLeft(2, "0"c)
-        D = Val(LATGSEGDEC).ToString
+        D = Val(LATGSEGDEC).ToString(System.Globalization.CultureInfo.InvariantCulture)
         ' D keeps the five decimal places of the seconds. For example, "07.50000" gives C = "07"
         ' and D = "50000".
         D = Fix((Val(D) - Fix(Val(C))) * 100000).ToString.PadLeft(5, "0"c)
@@ -419,11 +419,11 @@ Partial Public Class FormMEMORIALINCRA
         LONGMS = VLOCM
         LONGGRAUS = CStr(Abs(Fix(LONGMS)))
         LONGSEG = CStr(Abs(Fix((LONGMS - Fix(LONGMS)) * 60)))
-        LONGSEGDEC = Format(Abs(((LONGMS - Fix(LONGMS)) * 60 - Fix((LONGMS - Fix(LONGMS)) * 60)) * 60), "00.00000")
+        LONGSEGDEC = Replace(Format(Abs(((LONGMS - Fix(LONGMS)) * 60 - Fix((LONGMS - Fix(LONGMS)) * 60)) * 60), "00.00000"), ",", ".")
         E = LONGGRAUS
         F = LONGSEG.PadLeft(2, "0"c)
         G = Fix(Val(LONGSEGDEC)).ToString.PadLeft(2, "0"c)
-        H = Val(LONGSEGDEC).ToString
+        H = Val(LONGSEGDEC).ToString(System.Globalization.CultureInfo.InvariantCulture)
         H = Fix((Val(H) - Fix(Val(G))) * 100000).ToString.PadLeft(5, "0"c)
 
         'Latitude em Graus decimal

@@ -55,8 +55,6 @@ Partial Public Class FormMEMORIALINCRA
         CB = 0.75 * E2 + 0.9375 * E4 + 1.025390625 * E6 + 1.07666015625 * E8 + 1.1103057861328125 * E10
         KB = CB * EIXOA * (1 - EXC2) / 2
         CA = 1 + 0.75 * E2 + 0.703125 * E4 + 0.68359375 * E6 + 0.67291259765625 * E8 + 0.6661834716796875 * E10
-        ' PI is a field assigned only in CALCULA_LOCAL. If this routine runs first, PI is 0, KA
-        ' becomes 0 and LATAPROX below divides by zero, so CALCULA_LOCAL must run before it.
         KA = CA * EIXOA * (1 - EXC2) * PI / 180
         RAD2GR = 180 / (Atan(1) * 4)
         If LON < 0 Then GRLON = 1 + Int(LON) Else GRLON = Int(LON)
@@ -66,12 +64,12 @@ Partial Public Class FormMEMORIALINCRA
             LONDEC = GRLON + MINLON + (MSLON - (1 + Int(MSLON))) * 100 / 3600
         Else
             MINLON = Int(MSLON) / 60
-            LONDEC = GRLON + MINLON + (Int(MSLON) - MSLON) * 100 / 3600
+            LONDEC = GRLON + MINLON + (MSLON - Int(MSLON)) * 100 / 3600
         End If
         CC = 0.234375 * E4 + 0.41015625 * E6 + 0.538330078125 * E8 + 0.63446044921875 * E10
         CD = 0.068359375 * E6 + 0.15380859375 * E8 + 0.23792266845703125 * E10
         CE = 0.01922607421875 * E8 + 0.0528717041015625 * E10
-        CF = 0.00487518310546875 * E10
+        CF = 0.00528717041015625 * E10
         ' Latitude and longitude arrive packed as degrees.minutesseconds. For -15.4730: GRLAT =
         ' -15, MSLAT = -47.30, MINLAT = -47/60 and the seconds term is -30/3600, giving
         ' -15°47'30".
@@ -82,7 +80,7 @@ Partial Public Class FormMEMORIALINCRA
             LATDEC = GRLAT + MINLAT + (MSLAT - (1 + Int(MSLAT))) * 100 / 3600
         Else
             MINLAT = Int(MSLAT) / 60
-            LATDEC = GRLAT + MINLAT + (Int(MSLAT) - MSLAT) * 100 / 3600
+            LATDEC = GRLAT + MINLAT + (MSLAT - Int(MSLAT)) * 100 / 3600
         End If
         Dim KE, KF, CONVGR, CONVABS, CONVG, CONVMD, CONVMIN, CONVSEG, CONVSEGF, CONVNEG, GRLAT2, MSLAT2, MINLAT2, LATDEC2, NORTE1, NORTE2, NORTE3, LESTE1, LESTE2, NORTE4, LESTE3, NORTE, LESTE, GRLON2 As Double
         If LON < 0 Then GRLON2 = 1 + Int(LON) Else GRLON2 = Int(LON)
@@ -93,7 +91,7 @@ Partial Public Class FormMEMORIALINCRA
             LONDEC2 = GRLON2 + MINLON2 + (MSLON2 - (1 + Int(MSLON2))) * 100 / 3600
         Else
             MINLON2 = Int(MSLON2) / 60
-            LONDEC2 = GRLON2 + MINLON2 + (Int(MSLON2) - MSLON2) * 100 / 3600
+            LONDEC2 = GRLON2 + MINLON2 + (MSLON2 - Int(MSLON2)) * 100 / 3600
         End If
         Dim RAION As Double = EIXOA / Sqrt(1 - EXC2 * Sin(LATDEC * PI / 180) ^ 2)
         ' 0.9996 is the UTM central scale factor. Multiplying by Sign(LATDEC) makes the arc
@@ -111,10 +109,10 @@ Partial Public Class FormMEMORIALINCRA
             LATDEC2 = GRLAT2 + MINLAT2 + (MSLAT2 - (1 + Int(MSLAT2))) * 100 / 3600
         Else
             MINLAT2 = Int(MSLAT2) / 60
-            LATDEC2 = GRLAT2 + MINLAT2 + (Int(MSLAT2) - MSLAT2) * 100 / 3600
+            LATDEC2 = GRLAT2 + MINLAT2 + (MSLAT2 - Int(MSLAT2)) * 100 / 3600
         End If
         NORTE3 = 5.5245825495862E-22 * RAION * Sin(RADIANOS(LATDEC * Sign(LATDEC))) * Cos(RADIANOS(LATDEC * Sign(LATDEC))) ^ 3 / 24 * (5 - Tan(RADIANOS(LATDEC * Sign(LATDEC))) ^ 2 + 9 * EXCL2 * Cos(RADIANOS(LATDEC * Sign(LATDEC))) ^ 2 + 4 * EXCL2 ^ 2 * Cos(RADIANOS(LATDEC * Sign(LATDEC))) ^ 4) * 0.9996 * 1.0E+16 * ((LONDEC - MC) * 3600 * 0.0001 * Sign((LONDEC - MC) * 3600 * 0.0001)) ^ 4
-        NORTE4 = 1.29852166793243E-32 * RAION * (Sin(RADIANOS(LATDEC2 * Sign(LATDEC2))) * (Cos(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 5 / 720) * (61 - 58 * Tan(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 2 + Tan(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 4 + 270 * EXCL2 * Cos(LATDEC2 * Sign(LATDEC2)) ^ 2 - 330 * EXCL2 * Sin(LATDEC2 * Sign(LATDEC2)) ^ 2) * 0.9996 * 1.0E+24) * (0.0001 * (MC * Sign(MC) - LONDEC2 * Sign(LONDEC2)) * 3600 * Sign(0.0001 * (LONDEC2 * Sign(MC) - MC * Sign(LONDEC2)) * 3600)) ^ 6
+        NORTE4 = 1.29852166793243E-32 * RAION * (Sin(RADIANOS(LATDEC2 * Sign(LATDEC2))) * (Cos(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 5 / 720) * (61 - 58 * Tan(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 2 + Tan(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 4 + 270 * EXCL2 * Cos(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 2 - 330 * EXCL2 * Sin(RADIANOS(LATDEC2 * Sign(LATDEC2))) ^ 2) * 0.9996 * 1.0E+24) * (0.0001 * (MC * Sign(MC) - LONDEC2 * Sign(LONDEC2)) * 3600 * Sign(0.0001 * (LONDEC2 * Sign(MC) - MC * Sign(LONDEC2)) * 3600)) ^ 6
         NORTE = NORTE1 + NORTE2 + NORTE3 + NORTE4
         ' Dividing the northing by k0 times the arc length per radian gives a first latitude
         ' estimate in radians. DELTALAT refines it by series inversion of the meridian arc.
@@ -159,12 +157,12 @@ Partial Public Class FormMEMORIALINCRA
         CONVMIN = Int(CONVMD)
         CONVSEG = Abs(Int(CONVMD) - CONVMD) * 60
         CONVSEGF = CONVSEG / 10000
-        ' Packs the convergence as -DD.MMSSss. It is always negative because CONVABS dropped the
-        ' sign. 0.5 degrees gives CONVMIN 30 and CONVNEG -0.30.
-        CONVNEG = -(CONVMIN / 100 + CONVG + CONVSEGF)
+        ' Packs the convergence as +DD.MMSSss or -DD.MMSSss, with the sign of the longitude offset
+        ' times the latitude, as (LON - MC) * sin(LAT). 0.5 degrees gives CONVMIN 30 and 0.30.
+        CONVNEG = (CONVMIN / 100 + CONVG + CONVSEGF) * Sign((LONDEC - MC) * LATDEC)
         CONVERG = CONVNEG
-        VCM = Format(CONVERG, "#00.000000")
-        ' The slices rely on the "#00.000000" layout: characters 1-3 hold sign and degrees, 5-6
+        VCM = Format(CONVERG, "+00.000000;-00.000000")
+        ' The slices rely on the "+00.000000" layout: characters 1-3 hold sign and degrees, 5-6
         ' the minutes. -0.30 becomes -00°30'00.00" plus a trailing space.
         VCM = Mid(VCM, 1, 3) & "°" & Mid(VCM, 5, 2) & "'" & Format(CONVSEGF * 10000, "00.00") & """ "
     End Sub

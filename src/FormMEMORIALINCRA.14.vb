@@ -79,7 +79,7 @@ Partial Public Class FormMEMORIALINCRA
         beta8 = (315 / 16384) * (Math.Sqrt(((a_Meridiano ^ 2) - (D_Meridiano ^ 2))) / a_Meridiano) ^ 8 _
               + (3465 / 65536) * (Math.Sqrt(((a_Meridiano ^ 2) - (D_Meridiano ^ 2))) / a_Meridiano) ^ 10
 
-        beta10 = (639 / 131072) * (Math.Sqrt(((a_Meridiano ^ 2) - (D_Meridiano ^ 2))) / a_Meridiano) ^ 10
+        beta10 = (693 / 131072) * (Math.Sqrt(((a_Meridiano ^ 2) - (D_Meridiano ^ 2))) / a_Meridiano) ^ 10
 
         ' delta4, delta6, delta8, C2 and C4 are the coefficients of sin 2φ through sin 10φ.
         ' Each is beta times b²/a, divided by 2, 4, 6, 8 or 10.
@@ -123,9 +123,9 @@ Partial Public Class FormMEMORIALINCRA
         F0 = Math.Tan(RADIANOS(J) * Math.Sign(J)) / (720 * (a_Meridiano / Math.Sqrt(1 - ((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / a_Meridiano ^ 2 _
                 * (Math.Sin(RADIANOS(J)) ^ 2))) ^ 6 * Math.Sin(RADIANOS(0.000277777777777777))) _
                 * (61 + 90 * (Math.Tan(RADIANOS(J) * Math.Sign(J)) ^ 2) + 45 * (Math.Tan(RADIANOS(J) * Math.Sign(J)) ^ 4) _
-                + 107 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 2 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 2) _
-                - 162 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 2 * (Math.Sin(RADIANOS(J) * Math.Sign(J)) ^ 2) _
-                - 45 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 2 * (Math.Tan(RADIANOS(J) * Math.Sign(J)) ^ 2) _
+                + 107 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 2 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 2) _
+                - 162 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 2 * (Math.Sin(RADIANOS(J) * Math.Sign(J)) ^ 2) _
+                - 45 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 2 * (Math.Tan(RADIANOS(J) * Math.Sign(J)) ^ 2) _
                 * (Math.Sin(RADIANOS(J) * Math.Sign(J)) ^ 2)) _
                 * 1.0024033635872278 * 1.0E+36
 
@@ -141,10 +141,10 @@ Partial Public Class FormMEMORIALINCRA
         H0 = Math.Tan(RADIANOS(J) * Math.Sign(J)) / (24 * (a_Meridiano / Math.Sqrt(1 - ((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / a_Meridiano ^ 2 _
                 * (Math.Sin(RADIANOS(J)) ^ 2))) ^ 4 * Math.Sin(RADIANOS(0.000277777777777777))) _
                 * (5 + 3 * (Math.Tan(RADIANOS(J) * Math.Sign(J)) ^ 2) _
-                + 6 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 2 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 2) _
-                - 6 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 2 * (Math.Sin(RADIANOS(J) * Math.Sign(J)) ^ 2) _
-                - 3 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 4 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 4) _
-                - 9 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano ^ 2) ^ 4 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 4) _
+                + 6 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 2 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 2) _
+                - 6 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 2 * (Math.Sin(RADIANOS(J) * Math.Sign(J)) ^ 2) _
+                - 3 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 4 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 4) _
+                - 9 * (Math.Sqrt((a_Meridiano ^ 2) - (D_Meridiano ^ 2)) / D_Meridiano) ^ 4 * (Math.Cos(RADIANOS(J) * Math.Sign(J)) ^ 4) _
                 * (Math.Sin(RADIANOS(J) * Math.Sign(J)) ^ 2)) _
                 * 1.0016016012808964 * 1.0E+24
 

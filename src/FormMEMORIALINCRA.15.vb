@@ -75,7 +75,7 @@ Partial Public Class FormMEMORIALINCRA
         XA2 = (0.234375 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 4) + (0.41015625 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 6) + (0.538330078125 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 8) + (0.63446044921875 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 10)
         XA3 = (0.068359375 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 6) + (0.15380859375 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 8) + (0.23792266845703125 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 10)
         XA4 = (0.01922607421875 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 8) + (0.0528717041015625 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 10)
-        XA5 = (0.00487518310546875 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 10)
+        XA5 = (0.00528717041015625 * ((Sqrt(KSEMI ^ 2 - KEXC ^ 2)) / KSEMI) ^ 10)
         XB1 = ((XA1 * KSEMI * (1 - (((KSEMI ^ 2) - (KEXC ^ 2)) / (KSEMI ^ 2)))) / 2)
         XB2 = ((XA2 * KSEMI * (1 - (((KSEMI ^ 2) - (KEXC ^ 2)) / (KSEMI ^ 2)))) / 4)
         XB3 = ((XA3 * KSEMI * (1 - (((KSEMI ^ 2) - (KEXC ^ 2)) / (KSEMI ^ 2)))) / 6)
@@ -99,7 +99,7 @@ Partial Public Class FormMEMORIALINCRA
         ' Each trailing constant is (1/0.9996)^n * 10^(6n). 1.0004001600640255 is 1/0.9996, and n
         ' = 6 gives 1.0024033635872278 * 10^36. It removes the scale factor and cancels the 10^-6
         ' carried by XB1^n.
-        Lon1 = ((XX3 / (XX4 * Sin(RADIANOS(Lat6a)))) * ((61) + ((90) * ((Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2)) + ((45) * ((Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 4)) + ((107) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 2) * ((Cos((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2)) - ((162) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 2) * ((Sin((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2)) - ((45) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 2) * ((Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2) * ((Sin((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2))) * 1.0024033635872278 * 10 ^ 36)
+        Lon1 = ((XX3 / (XX4 * Sin(RADIANOS(Lat6a)))) * ((61) + ((90) * ((Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2)) + ((45) * ((Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 4)) + ((107) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 2) * ((Cos((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2)) - ((162) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 2) * ((Sin((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2)) - ((45) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 2) * ((Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2) * ((Sin((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2))) * 1.0024033635872278 * 10 ^ 36)
         Dim XX5 As Double
         XX5 = Tan(RADIANOS(Lat0) * Math.Sign(Lat0))
         Dim XX6 As Double
@@ -111,7 +111,7 @@ Partial Public Class FormMEMORIALINCRA
         Dim XX8 As Double
         XX8 = 24 * (((KSEMI / (Sqrt(1 - (((KSEMI ^ 2) - (KEXC ^ 2)) / (KSEMI ^ 2)) * (Sin(RADIANOS(Lat0))) ^ 2)))) ^ 4)
         Lat6a = 0.000277777777777777
-        Lon3 = ((XX7 / (XX8 * Sin(RADIANOS(Lat6a)))) * ((5) + ((3) * (Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2) + ((6) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 2) * (Cos(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 2)) - ((6) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 2) * (Sin(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 2)) - ((3) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 4) * (Cos(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 4)) - ((9) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / (KEXC ^ 2)) ^ 4) * (Cos(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 4) * (Sin(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 2))) * 1.0016016012808964 * 10 ^ 24)
+        Lon3 = ((XX7 / (XX8 * Sin(RADIANOS(Lat6a)))) * ((5) + ((3) * (Tan((RADIANOS(Lat0) * Math.Sign(Lat0)))) ^ 2) + ((6) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 2) * (Cos(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 2)) - ((6) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 2) * (Sin(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 2)) - ((3) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 4) * (Cos(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 4)) - ((9) * (((Sqrt((KSEMI ^ 2) - (KEXC ^ 2))) / KEXC) ^ 4) * (Cos(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 4) * (Sin(RADIANOS(Lat0) * Math.Sign(Lat0)) ^ 2))) * 1.0016016012808964 * 10 ^ 24)
         ' XB1 is reused. From here on it holds the easting offset in millions of metres, so 123456
         ' m gives 0.123456. Everything below that reads XB1 depends on this coming after the
         ' latitude iteration.
@@ -235,10 +235,10 @@ Partial Public Class FormMEMORIALINCRA
         ' NCD 0 gives 59.964 s, which formats as "60" and yields 11°00'00".
         If Val(vss) = 60 Then
             vss = Replace(vss, "60", "00", 1, 1)
-            VMM = Format(Abs(MIN + 1), "00")
+            VMM = Format(Abs(MIN) + 1, "00")
             If VMM = "60" Then
                 VMM = "00"
-                VhGO = CStr(Abs(DEG + 1))
+                VhGO = CStr(Abs(DEG) + 1)
             End If
         End If
         If NCD > -1 Then vss = vss & Chr(34)

@@ -275,9 +275,8 @@ Partial Public Class FormMEMORIALINCRA
         OpenFileDialog1.FileName = XARQM
         OpenFileDialog1.DefaultExt = "MEM"
         OpenFileDialog1.Filter = "Arquivo de Memorial INCRA (*.MEM) |*.MEM"
-        ' The dialog result is not checked. On Cancel, FileName keeps the preset XARQM, so the
-        ' current file is loaded again.
-        OpenFileDialog1.ShowDialog()
+        ' Cancel leaves the form and the current file as they are.
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         XARQM = OpenFileDialog1.FileName
         Me.Text = "MEMORIAL INCRA * " & XARQM
         LER_DADOSX()
@@ -335,8 +334,8 @@ Partial Public Class FormMEMORIALINCRA
         SaveFileDialog1.Filter = "Arquivo de Memorial (*.MEM) |*.MEM"
 
         SaveFileDialog1.FileName = XARQM
-        ' On Cancel, FileName stays as XARQM, and GRAVAR_DADOSX still writes to that name.
-        SaveFileDialog1.ShowDialog()
+        ' Cancel writes nothing.
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         XARQM = SaveFileDialog1.FileName
         Me.Text = "MEMORIAL INCRA * " & XARQM
 

@@ -7,6 +7,8 @@ Partial Public Class FormMEMORIALINCRA
 
         ' ILBP must be set before the text boxes are filled. Assigning their Text fires the
         ' TextChanged handlers, which write back into the arrays at ILBP and rebuild the list.
+        ' Clearing the list while it is rebuilt can report no selection (-1), which keeps ILBP.
+        If LBPONTOS.SelectedIndex < 0 Then Exit Sub
         ILBP = LBPONTOS.SelectedIndex
         TXTPONTO.Text = XPONTO(ILBP)
         TXTCONFRONTANTE.Text = XCONFRONTA(ILBP)

@@ -7,23 +7,27 @@ Partial Public Class FormMEMORIALINCRA
         ' Channel 2 is fixed. The reader routines below read from it directly, so it must be open
         ' before any of them is called.
         FileOpen(2, XARQM, OpenMode.Input)
-        X00 = LineInput(2)
-        ' "00**INCRA" and "00**GERAL" must be tested before "00**" because "00**" is a prefix of
-        ' them. Reordering would send these files to LER_DADOSXXX.
-        If Mid(X00, 1, 9) = "00**INCRA" Then
-            Call LER_DADOSX00()
-        ElseIf Mid(X00, 1, 9) = "00**GERAL" Then
-            MsgBox("*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")
-        ElseIf Mid(X00, 1, 4) = "00-*" Then
-            Call LER_DADOSX00()
-        ElseIf Mid(X00, 1, 4) = "00**" Then
-            Call LER_DADOSXXX()
-        ElseIf Mid(X00, 1, 3) = "01-" Then
-            Call LER_DADOSXVV()
-        Else
-            MsgBox("*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")
-        End If
-        FileClose(2)
+        ' Channel 2 is closed even when a reader fails, so the next FileOpen on it works.
+        Try
+            X00 = LineInput(2)
+            ' "00**INCRA" and "00**GERAL" must be tested before "00**" because "00**" is a prefix
+            ' of them. Reordering would send these files to LER_DADOSXXX.
+            If Mid(X00, 1, 9) = "00**INCRA" Then
+                Call LER_DADOSX00()
+            ElseIf Mid(X00, 1, 9) = "00**GERAL" Then
+                MsgBox("*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")
+            ElseIf Mid(X00, 1, 4) = "00-*" Then
+                Call LER_DADOSX00()
+            ElseIf Mid(X00, 1, 4) = "00**" Then
+                Call LER_DADOSXXX()
+            ElseIf Mid(X00, 1, 3) = "01-" Then
+                Call LER_DADOSXVV()
+            Else
+                MsgBox("*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")
+            End If
+        Finally
+            FileClose(2)
+        End Try
         If XSGL = 1 Then RB1.Checked = True
         If XSGL = 2 Then RB2.Checked = True
     End Sub

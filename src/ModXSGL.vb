@@ -37,11 +37,18 @@ Module ModXSGL
     Dim Zo(1) As Double
 
     ''' <summary>
-    ''' Module fields are set on first use, so messages go to the editor of the document that was
-    ''' active at that moment.
+    ''' Read at each use, so messages go to the editor of the document that is active now.
     ''' </summary>
-    Dim doc As Document = Application.DocumentManager.MdiActiveDocument
-    Dim ed As Editor = doc.Editor
+    Private ReadOnly Property doc As Document
+        Get
+            Return Application.DocumentManager.MdiActiveDocument
+        End Get
+    End Property
+    Private ReadOnly Property ed As Editor
+        Get
+            Return doc.Editor
+        End Get
+    End Property
 
     Private XnomeSistema As String
 
@@ -320,8 +327,8 @@ Module ModXSGL
 
             ' Trapezoid sum for the area. Over a closed ring the E differences add to zero, so the
             ' 150000/250000 false origin cancels. The order (0,0),(10,0),(10,10),(0,10) gives 0 +
-            ' 0 - 100 + 0 = -100, so counter-clockwise input yields a negative area, and the sign
-            ' is kept.
+            ' 0 - 100 + 0 = -100, so counter-clockwise input gives a negative sum, and the area is
+            ' its absolute value.
             If Linha > 0 Then
 
                 'CalcularAreaTerreno
@@ -390,8 +397,8 @@ Module ModXSGL
         DistanciaAcumuladaPerimetro = DistanciaAcumuladaPerimetro + Distancia
 
         ' Square metres divided by 10000 give hectares, so 12345.678 m² shows as 1.2346 ha.
-        XCells19 = Math.Round(AreaAux / 10000, 4)
-        XCells191 = Math.Round(AreaAux, 2)
+        XCells19 = Math.Round(Math.Abs(AreaAux) / 10000, 4)
+        XCells191 = Math.Round(Math.Abs(AreaAux), 2)
         XCells111 = Math.Round(DistanciaAcumuladaPerimetro, 2)
 
         ed.WriteMessage(vbCrLf & "----------------------------------------")
@@ -586,8 +593,8 @@ Module ModXSGL
         XCellsI20(Linha - 1) = Distancia
         AreaAux = AreaAux + (((lon22 - lon11) * (lat22 + lat11)) / 2)
         DistanciaAcumuladaPerimetro = DistanciaAcumuladaPerimetro + Distancia
-        XCells19 = AreaAux / 10000
-        XCells191 = AreaAux
+        XCells19 = Math.Abs(AreaAux) / 10000
+        XCells191 = Math.Abs(AreaAux)
         XCells111 = DistanciaAcumuladaPerimetro
 
         ed.WriteMessage(vbCrLf & "----------------------------------------")
@@ -1121,7 +1128,7 @@ Module ModXSGL
 
     ''' <summary>
     ''' Parses text such as 45°30'36" into decimal degrees: 45 + 30/60 + 36/3600 = 45.51. The sign
-    ''' is taken only from the degree field.
+    ''' is taken only from the degree field, and text missing a mark gives 0.
     ''' </summary>
     Public Function FANGDEC(ANG As String) As Double
 
@@ -1129,24 +1136,25 @@ Module ModXSGL
         Dim Aux1 As String, Aux2 As String, Aux3 As String
         Dim I1 As Integer, I2 As Integer, I3 As Integer
 
-        I1 = ANG.IndexOf("°")
-        I2 = ANG.IndexOf("'")
-        I3 = ANG.IndexOf(Chr(34))
-
-        Aux1 = Mid(ANG, 1, (I1 - 0))
-        ' IndexOf is zero-based and Mid one-based, so I1 + 2 is the first character after the
-        ' degree sign.
-        Aux2 = Mid(ANG, I1 + 2, I2 - I1 - 1)
-        Aux3 = Mid(ANG, I2 + 2, I3 - I2 - 1)
-        ' Val only reads a dot as the decimal separator, so a comma in the seconds is turned into
-        ' one.
-        Aux3 = Aux3.Replace(",", ".")
-
         Try
+
+            I1 = ANG.IndexOf("°")
+            I2 = ANG.IndexOf("'")
+            I3 = ANG.IndexOf(Chr(34))
+
+            Aux1 = Mid(ANG, 1, (I1 - 0))
+            ' IndexOf is zero-based and Mid one-based, so I1 + 2 is the first character after the
+            ' degree sign.
+            Aux2 = Mid(ANG, I1 + 2, I2 - I1 - 1)
+            Aux3 = Mid(ANG, I2 + 2, I3 - I2 - 1)
+            ' Val only reads a dot as the decimal separator, so a comma in the seconds is turned
+            ' into one.
+            Aux3 = Aux3.Replace(",", ".")
 
             Aux = Math.Abs(Val(Aux1)) + (Val(Aux2) / 60) + (Val(Aux3) / 3600)
 
-            If Val(Aux1) < 0 Then
+            ' The sign is read from the text, as Val("-0") is 0.
+            If InStr(Aux1, "-") > 0 Then
                 Aux *= -1
             End If
 

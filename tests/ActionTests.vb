@@ -117,4 +117,33 @@ Public Class ActionTests
         Assert.Equal("399.96", Value("X87"))
     End Sub
 
+    ' Vertices 1 and 3 swapped make the outline counter-clockwise.
+    <Theory>
+    <InlineData("RB1")>
+    <InlineData("RB2")>
+    Public Sub QuadrosAnaliticosGivesThePositiveAreaOfACounterClockwiseOutline(ByVal button As String)
+        Dim v() As Object = Survey("X64", 6)
+        Dim i1 As Integer = Array.IndexOf(v, "X201"), i3 As Integer = Array.IndexOf(v, "X203")
+        Dim t As Object = v(i1 + 1) : v(i1 + 1) = v(i3 + 1) : v(i3 + 1) = t
+        Reset(v)
+        Run(Sub(f)
+                CType(f.Controls(button), RadioButton).Checked = True
+                f.CMDQUADROANALITICO.PerformClick()
+            End Sub)
+        Assert.Equal({"9998.12", "0.9998"}, {Value("X85"), Value("X86")})
+    End Sub
+
+    ' Just south of the equator GEO reads the latitudes back from -0°27'..., which stay southern.
+    <Fact>
+    Public Sub QuadrosAnaliticosGeoKeepsTheSouthernLatitudeJustBelowTheEquator()
+        Reset(Survey().Select(Function(x) If(TypeOf x Is String, CStr(x).Replace(";7400", ";9950"), x)).ToArray())
+        Run(Sub(f)
+                CType(f.Controls("RB2"), RadioButton).Checked = True
+                f.CMDQUADROANALITICO.PerformClick()
+            End Sub)
+        ' Vertex 1 is 100 m north of vertex 0 on the local plane too.
+        Dim north As Func(Of Integer, Double) = Function(i) CDbl(CStr(Value("X20" & i)).Split(";"c)(22))
+        Assert.InRange(north(1) - north(0), 99.9, 100.1)
+    End Sub
+
 End Class

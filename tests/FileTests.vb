@@ -119,6 +119,28 @@ Public Class FileTests
         Assert.Empty(Messages)
     End Sub
 
+    <Fact>
+    Public Sub CancelInSalvarAndAbrirLeavesTheFileAndTheForm()
+        Dim path As String = NewFile({"MEMORIAL"})
+        Reset(Survey("VXARQM", path))
+        Run(Sub(f)
+                f.CMDSALVARDADOS.PerformClick()
+                f.CMDABRIRDADOS.PerformClick()
+            End Sub)
+        Assert.Equal({"MEMORIAL"}, IO.File.ReadAllLines(path))
+        Assert.Empty(Messages)
+    End Sub
+
+    ' A reader that fails still closes the file, so the next one opens.
+    <Fact>
+    Public Sub AbrirAFileThatEndsEarlyFailsAndTheNextFileStillOpens()
+        Reset()
+        FileToPick = NewFile({"00**INCRA", "01-XYZ"})
+        Run(Sub(f) Assert.ThrowsAny(Of Exception)(Sub() f.CMDABRIRDADOS.PerformClick()))
+        Open(NewFile({"00**GERAL"}), Sub(f) Exit Sub)
+        Assert.Equal({"*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***"}, Messages)
+    End Sub
+
     <Theory>
     <InlineData("00**GERAL", "*** ESTE ARQUIVO É DO MEMORIAL GERAL, NÃO PODE SER ABERTO AQUI. ***")>
     <InlineData("MEMORIAL", "*** FORMATO DE ARQUIVO INVALIDO, NÃO PODE SER ABERTO. ***")>

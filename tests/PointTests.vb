@@ -44,6 +44,7 @@ Public Class PointTests
 
     <Theory>
     <InlineData(10.99999999, 2, "11°00'00,00""")>
+    <InlineData(-10.99999999, 2, "-11°00'00,00""")>
     <InlineData(45.5, -1, "45°30'")>
     Public Sub AnglesCarrySecondsThatRoundTo60(ByVal degrees As Double, ByVal decimals As Integer, ByVal text As String)
         Using f As New FormMEMORIALINCRA
