@@ -6,6 +6,14 @@ Public Class ActionTests
         CType(f.Controls.Find(name, True)(0), Button).PerformClick()
     End Sub
 
+    ' QUADROS ANALITICOS with the given SGL button checked.
+    Private Shared Sub Quadros(ByVal button As String)
+        Run(Sub(f)
+                CType(f.Controls(button), RadioButton).Checked = True
+                f.CMDQUADROANALITICO.PerformClick()
+            End Sub)
+    End Sub
+
     ' Degrees, minutes and seconds as the form writes them, e.g. 23°29'52,369" S.
     Private Shared Function Seconds(ByVal dms As String) As Double
         Dim p() As String = dms.Trim(" "c, "S"c, "W"c, """"c, "+"c).Split("°"c, "'"c)
@@ -90,10 +98,7 @@ Public Class ActionTests
     <InlineData("RB2", 2)>
     Public Sub QuadrosAnaliticosComputesTheGeodeticAndLocalValuesOfEveryVertex(ByVal button As String, ByVal sgl As Integer)
         Reset(Survey("X64", 6))
-        Run(Sub(f)
-                CType(f.Controls(button), RadioButton).Checked = True
-                f.CMDQUADROANALITICO.PerformClick()
-            End Sub)
+        Quadros(button)
         Dim lat() As Double = {84592.368544, 84589.118617, 84589.162917, 84592.412845}
         Dim lon() As Double = {169050.841547, 169050.793501, 169047.269701, 169047.317723}
         Dim k() As Double = {1.00009413, 1.00009413, 1.00009364, 1.00009364}
@@ -126,10 +131,7 @@ Public Class ActionTests
         Dim i1 As Integer = Array.IndexOf(v, "X201"), i3 As Integer = Array.IndexOf(v, "X203")
         Dim t As Object = v(i1 + 1) : v(i1 + 1) = v(i3 + 1) : v(i3 + 1) = t
         Reset(v)
-        Run(Sub(f)
-                CType(f.Controls(button), RadioButton).Checked = True
-                f.CMDQUADROANALITICO.PerformClick()
-            End Sub)
+        Quadros(button)
         Assert.Equal({"9998.12", "0.9998"}, {Value("X85"), Value("X86")})
     End Sub
 
@@ -137,10 +139,7 @@ Public Class ActionTests
     <Fact>
     Public Sub QuadrosAnaliticosGeoKeepsTheSouthernLatitudeJustBelowTheEquator()
         Reset(Survey().Select(Function(x) If(TypeOf x Is String, CStr(x).Replace(";7400", ";9950"), x)).ToArray())
-        Run(Sub(f)
-                CType(f.Controls("RB2"), RadioButton).Checked = True
-                f.CMDQUADROANALITICO.PerformClick()
-            End Sub)
+        Quadros("RB2")
         ' Vertex 1 is 100 m north of vertex 0 on the local plane too.
         Dim north As Func(Of Integer, Double) = Function(i) CDbl(CStr(Value("X20" & i)).Split(";"c)(22))
         Assert.InRange(north(1) - north(0), 99.9, 100.1)
