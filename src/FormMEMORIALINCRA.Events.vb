@@ -231,18 +231,16 @@ Partial Public Class FormMEMORIALINCRA
         CtrlPos(UBound(CtrlPos)).Height = Me.Height
     End Sub
     Private Sub CRTFTXT2()
-        Dim LARQRTF As String = XARQRTF
-        Dim LARQTXT As String = XARQTXT
         Dim objRichText As New RichTextBox
         Dim strRTFCode As New System.Text.StringBuilder
-        objRichText.LoadFile(LARQRTF, RichTextBoxStreamType.RichText)
+        objRichText.LoadFile(XARQRTF, RichTextBoxStreamType.RichText)
 
         ' RichTextBox.Text separates lines with LF only, so they are changed to CRLF for the text
         ' file.
         strRTFCode.Append(objRichText.Text).Replace(vbLf, vbCrLf)
         Try
             ' StreamWriter(path) overwrites any existing file and writes UTF-8.
-            Dim objWriter As New System.IO.StreamWriter(LARQTXT)
+            Dim objWriter As New System.IO.StreamWriter(XARQTXT)
             objWriter.Write(strRTFCode.ToString())
             objWriter.Close()
             strRTFCode = Nothing

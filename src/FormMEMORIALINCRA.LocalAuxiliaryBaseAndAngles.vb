@@ -9,20 +9,16 @@ Partial Public Class FormMEMORIALINCRA
     ''' PCD5^2)/PCA5.
     ''' </summary>
     Private Sub CALCULA_LOCAL_AUXILIAR_BASE(ByVal PCA2 As String, ByVal PCA5 As Double, ByVal PCD5 As Double, ByVal PCD6 As Integer, ByVal PCA7 As String, ByVal PCA10 As Double, ByVal PCD10 As Double, ByVal PCE16 As Double, ByRef PCL8 As Double, ByRef PCN8 As Double, ByRef PA_AN8 As Double)
-        Dim KN As String
         Dim KSEMI As Double
         Dim KEXC As Double
         Dim KNSUL As Integer
-        Dim KTEXTO As String
         Dim KFALX As Double
         Dim KFALY As Double
         Dim KMERIDC As Double
         PI = 3.14159265358979
-        KN = PCA2
         KSEMI = PCA5
         KEXC = PCD5
         KNSUL = PCD6
-        KTEXTO = PCA7
         KFALX = PCA10
         KFALY = PCD10
 

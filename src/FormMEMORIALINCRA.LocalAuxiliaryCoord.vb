@@ -8,18 +8,8 @@ Partial Public Class FormMEMORIALINCRA
     ''' method then returns the combined scale and elevation factor in PA_AM9.
     ''' </summary>
     Private Sub CALCULA_LOCAL_AUXILIAR_COORD(ByVal PCA2 As String, ByVal PCA5 As Double, ByVal PCD5 As Double, ByVal PCD6 As Integer, ByVal PCA7 As String, ByVal PCA10 As Double, ByVal PCD10 As Double, ByVal PCE16 As Double, ByVal PCL8 As Double, ByVal PCN8 As Double, ByVal PCG4 As String, ByVal PCH4 As Double, ByVal PCI4 As Double, ByRef PA_AM9 As Double)
-
-
-        Dim PCA2_ As String = PCA2
         Dim a_Meridiano As Double = PCA5
         Dim D_Meridiano As Double = PCD5
-
-        Dim PCD6_ As Integer = PCD6
-
-        Dim PCG4_ As String = PCG4
-        Dim PCH4_ As Double = PCH4
-        Dim PCI4_ As Double = PCI4
-
 
         PI = 3.14159265358979
 
@@ -31,10 +21,10 @@ Partial Public Class FormMEMORIALINCRA
 
         ' coordenada plana UTM  (N,E)
 
-        X_PONTO_NOVO = (500000 - PCH4_) * Math.Sign(500000 - PCH4_)
+        X_PONTO_NOVO = (500000 - PCH4) * Math.Sign(500000 - PCH4)
         ' The northing is measured south from a 10,000,000 m false origin, so this only holds
         ' for points south of the equator. Y, and so the latitude, are positive magnitudes.
-        Y_PONTO_NOVO = 10000000 - PCI4_
+        Y_PONTO_NOVO = 10000000 - PCI4
 
         Dim B0, Ag, B1, B2, B3, J As Double
         Dim LATITUDE_PONTO, LONGITUDE_DIF, PA_L10 As Double
@@ -181,10 +171,10 @@ Partial Public Class FormMEMORIALINCRA
         ' East of 500,000 the difference is subtracted from the meridian's magnitude, and west
         ' of it the difference is added. Example: PCD6 = -51 with a 0.5° difference east gives
         ' 50.5. At exactly 500,000 both branches give the same value, because X is zero.
-        If PCH4_ > 500000 Then
-            PA_L10 = (PCD6_ * Math.Sign(PCD6_)) - LONGITUDE_DIF
+        If PCH4 > 500000 Then
+            PA_L10 = (PCD6 * Math.Sign(PCD6)) - LONGITUDE_DIF
         Else
-            PA_L10 = (PCD6_ * Math.Sign(PCD6_)) + LONGITUDE_DIF
+            PA_L10 = (PCD6 * Math.Sign(PCD6)) + LONGITUDE_DIF
         End If
 
         L_PARA_M = Math.Tan(RADIANOS(J)) / (15 * (a_Meridiano / Math.Sqrt(1 - (Math.Sqrt(((a_Meridiano ^ 2) - (D_Meridiano ^ 2))) / a_Meridiano) ^ 2 _
@@ -204,7 +194,7 @@ Partial Public Class FormMEMORIALINCRA
         ' PCL8 and PCN8 must use the same positive-magnitude convention, or the means are
         ' wrong. On the central meridian this gives exactly 0.9996.
         K_PONTO = 0.9996 / Math.Sqrt(1 - (Math.Cos(RADIANOS((LATITUDE_PONTO + PCL8) / 2)) _
-                   * Math.Sin(RADIANOS((PA_L10 + PCN8) / 2 - (PCD6_ * Math.Sign(PCD6_))))) ^ 2)
+                   * Math.Sin(RADIANOS((PA_L10 + PCN8) / 2 - (PCD6 * Math.Sign(PCD6))))) ^ 2)
 
         ' a·√(1-e²)/(1-e²·sin²φ) is the geometric mean of the meridian and prime-vertical
         ' radii at the mean latitude.
@@ -215,7 +205,7 @@ Partial Public Class FormMEMORIALINCRA
         ' 637 give 0.99990, and multiplying by K = 0.9996 gives about 0.99950.
         FATOR_COMBINADO = R_MEDIO / (R_MEDIO + PCE16) * K_PONTO
 
-        If PCH4_ > 500000 Then
+        If PCH4 > 500000 Then
             Convergencia = (b_L_M * Q_X - DL_PARA_M * Q_X ^ 3 + L_PARA_M * Q_X ^ 5) / 3600 * -1
         Else
             Convergencia = (b_L_M * Q_X - DL_PARA_M * Q_X ^ 3 + L_PARA_M * Q_X ^ 5) / 3600

@@ -227,7 +227,7 @@ Partial Public Class FormMEMORIALINCRA
         FileClose(3)
         MsgBox("*** Memorial gravado em ==> " & XARQDOC & "<==")
         ' Style 3 opens Notepad maximized with focus. The quotes keep paths with spaces intact.
-        Dim X9 As Object = Shell("notepad.exe """ & XARQDOC & """", 3)
+        Shell("notepad.exe """ & XARQDOC & """", 3)
     End Sub
 
     Private Sub CMDBD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMDBD.Click
