@@ -168,9 +168,9 @@ Partial Public Class FormMEMORIALINCRA
         Catch
             ' If reading the registry fails, the whole MEMORIALINCRA subtree is deleted so the
             ' next run starts from the defaults set above.
-            Dim K_MEMREG As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Valnero", True)
-            K_MEMREG.DeleteSubKeyTree("MEMORIALINCRA")
-            K_MEMREG.Close()
+            K_MICREG = Registry.CurrentUser.OpenSubKey(MICREG, True)
+            K_MICREG.DeleteSubKeyTree("MEMORIALINCRA")
+            K_MICREG.Close()
             FLAGOK = False
             MsgBox("*** ERRO NA LEITURA/GRAVAÇÃO DE DADOS DO REGISTRO! *** CLIQUE EM SAIR E EXECUTE O MEMORIAL NOVAMENTE.", MsgBoxStyle.Exclamation)
         End Try
