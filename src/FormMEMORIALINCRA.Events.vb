@@ -317,7 +317,7 @@ Partial Public Class FormMEMORIALINCRA
         GR_VAR_REGX()
         Me.Close()
     End Sub
-    Private Sub CMDEXPORTAXLS_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMDEXPORTAXLS.Click
+    Private Sub CMDEXPORTAXLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CMDEXPORTAXLS.Click
         XTIPO = 31
         GR_VAR_REGX()
         Me.Close()
