@@ -262,7 +262,7 @@ Partial Public Class FormMEMORIALINCRA
     ''' </summary>
     Private Sub CALCULA_FATOR_ESCALAX()
         '****************** Constantes de calculo **************'
-        PI = 3.14159265358979
+        PI = XPi
         Dim SemiEixoMaior As Double
         If IDATUM = 0 Then  'SAD69
             SemiEixoMaior = 6378160

@@ -15,7 +15,7 @@ Partial Public Class FormMEMORIALINCRA
         Dim KFALX As Double
         Dim KFALY As Double
         Dim KMERIDC As Double
-        PI = 3.14159265358979
+        PI = XPi
         KSEMI = PCA5
         KEXC = PCD5
         KNSUL = PCD6

@@ -11,7 +11,7 @@ Partial Public Class FormMEMORIALINCRA
         Dim a_Meridiano As Double = PCA5
         Dim D_Meridiano As Double = PCD5
 
-        PI = 3.14159265358979
+        PI = XPi
 
         Dim X_PONTO_NOVO As Double
         Dim Y_PONTO_NOVO As Double

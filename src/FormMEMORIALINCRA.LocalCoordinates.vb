@@ -189,7 +189,7 @@ Partial Public Class FormMEMORIALINCRA
         Dim SEGAZTL, DISTTLCENTRO, XTL, YTL, DISTUTM, DISTTL, AZMUTM, AZMTL, AUXBASE1, AUXBASE2, CONVMER, FATOR As Double
         Dim VETX(9999) As Double
         Dim VETY(9999) As Double
-        PI = 3.14159265358979
+        PI = XPi
         NOMEDATUM = "*"
         If IDATUM = 0 Then
             SEMIEIXOA = 6378160

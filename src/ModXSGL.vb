@@ -222,7 +222,7 @@ Module ModXSGL
 
         Hemisf = XCells15
         ' Central meridian from degrees to radians: -51 gives about -0.8901.
-        Lonº = XCells13 / 57.29577951308238
+        Lonº = XCells13 / pº
 
         ' The southern hemisphere uses a false northing of 10,000,000 m.
         If Hemisf = 2 Then
@@ -286,10 +286,10 @@ Module ModXSGL
 
         'CALCULA OS SENOS E COSSENOS DA LATITUDE E DA LONGITUDE DO PONTO SGL
 
-        SenLat = Math.Sin(Lat0 / 57.29577951308238)
-        CosLat = Math.Cos(Lat0 / 57.29577951308238)
-        SenLon = Math.Sin(Lon0 / 57.29577951308238)
-        CosLon = Math.Cos(Lon0 / 57.29577951308238)
+        SenLat = Math.Sin(Lat0 / pº)
+        CosLat = Math.Cos(Lat0 / pº)
+        SenLon = Math.Sin(Lon0 / pº)
+        CosLon = Math.Cos(Lon0 / pº)
 
         'ConverteLatLongMedia
         '--------------------
@@ -440,7 +440,7 @@ Module ModXSGL
         '--------------------------------------------
 
         Hemisf = XCells15
-        Lonº = XCells13 / 57.29577951308238
+        Lonº = XCells13 / pº
 
         If Hemisf = 2 Then
             FN = 10000000
@@ -497,10 +497,10 @@ Module ModXSGL
 
         'CALCULA OS SENOS E COSSENOS DA LATITUDE E DA LONGITUDE DO PONTO SGL
 
-        SenLat = Math.Sin(Lat0 / 57.29577951308238)
-        CosLat = Math.Cos(Lat0 / 57.29577951308238)
-        SenLon = Math.Sin(Lon0 / 57.29577951308238)
-        CosLon = Math.Cos(Lon0 / 57.29577951308238)
+        SenLat = Math.Sin(Lat0 / pº)
+        CosLat = Math.Cos(Lat0 / pº)
+        SenLon = Math.Sin(Lon0 / pº)
+        CosLon = Math.Cos(Lon0 / pº)
 
         'ConverteLatLongMedia
         '--------------------
@@ -734,10 +734,10 @@ Module ModXSGL
         End While
 
         Lon0 = Lonº + Asin(Tanh(nn0_i) / (Math.Cos(YBi_i)))
-        Lon0 = Lon0 * 57.29577951308238
+        Lon0 = Lon0 * pº
 
         Lat0 = (Math.Atan(Sinh(XQ_ii)))
-        Lat0 = Lat0 * 57.29577951308238
+        Lat0 = Lat0 * pº
 
         '****************************************************************************************
 
@@ -797,10 +797,10 @@ Module ModXSGL
         End While
 
         Lon0 = Lonº + Asin(Tanh(nn0_i) / (Math.Cos(YBi_i)))
-        Lon0 = Lon0 * 57.29577951308238
+        Lon0 = Lon0 * pº
 
         Lat0 = (Math.Atan(Sinh(XQ_ii)))
-        Lat0 = Lat0 * 57.29577951308238
+        Lat0 = Lat0 * pº
 
         '****************************************************************************************
 
@@ -824,10 +824,10 @@ Module ModXSGL
 
         'Conversão do dado de entrada em graus para radianos
 
-        LatG = LatG / 57.29577951308238
+        LatG = LatG / pº
         Latº = 0
 
-        LongG = LongG / 57.29577951308238
+        LongG = LongG / pº
         If (Latº = 0) Then
             So = 0
         Else
@@ -893,8 +893,8 @@ Module ModXSGL
 
         'Conversão do dado de entrada em graus para radianos
 
-        LatG = LatG / 57.29577951308238
-        LongG = LongG / 57.29577951308238
+        LatG = LatG / pº
+        LongG = LongG / pº
 
         'Cálculo para conversão de Sistema de Coordenada Geodésica para Sistema de Coordenada CARTESIANO TRIDIMENCIONAL GEOCENTRICO.
 
