@@ -104,12 +104,12 @@ Partial Public Class FormMEMORIALINCRA
         Dim RADLA As Double
         Dim RADLO As Double
 
-        Dim Lgpar As String
-        Dim Laa As String
-        Dim szy As String
-        Dim Lgpard As String
-        Dim Laad As String
-        Dim szyd As String
+        Dim LONGITUGRAU As String
+        Dim LONGITUMIN As String
+        Dim LONGITUGS As String
+        Dim LATITUGRAU As String
+        Dim LATITUMIN As String
+        Dim LATITUGS As String
 
         UTMX = Val(VUTMX)
         UTMY = Val(VUTMY)
@@ -229,30 +229,30 @@ Partial Public Class FormMEMORIALINCRA
 
         ' Fix truncates toward zero and Abs drops the sign, so the text never carries a minus; the
         ' hemisphere letter is fixed.
-        Lgpar = Abs(Fix(RADLO))
-        Laa = Abs(Fix((RADLO - Fix(RADLO)) * 60))
+        LONGITUGRAU = Abs(Fix(RADLO))
+        LONGITUMIN = Abs(Fix((RADLO - Fix(RADLO)) * 60))
 
-        szy = Format(Abs(((((RADLO - Fix(RADLO)) * 60) - Fix((RADLO - Fix(RADLO)) * 60)) * 60)), "00.000")
+        LONGITUGS = Format(Abs(((((RADLO - Fix(RADLO)) * 60) - Fix((RADLO - Fix(RADLO)) * 60)) * 60)), "00.000")
 
         ' Format follows the current culture; replacing the point yields a decimal comma in either
         ' case.
-        szy = Replace(szy, ".", ",")
+        LONGITUGS = Replace(LONGITUGS, ".", ",")
 
-        VLO = Lgpar & "°" & Laa & "'" & szy & Chr(34) & " W"
+        VLO = LONGITUGRAU & "°" & LONGITUMIN & "'" & LONGITUGS & Chr(34) & " W"
         ' VLODEC and VLADEC hold the same text as VLO and VLA, without the hemisphere letter.
-        VLODEC = Lgpar & "°" & Laa & "'" & szy & Chr(34) & " "
+        VLODEC = LONGITUGRAU & "°" & LONGITUMIN & "'" & LONGITUGS & Chr(34) & " "
 
         'LATITUDE
         RADLA = FI1 - DLA2 / 3600 + DLA4 / 3600 - DLA6 / 3600
 
-        Lgpard = Abs(Fix(RADLA))
-        Laad = Abs(Fix((RADLA - Fix(RADLA)) * 60))
-        szyd = Format(Abs(((((RADLA - Fix(RADLA)) * 60) - Fix((RADLA - Fix(RADLA)) * 60)) * 60)), "00.000")
+        LATITUGRAU = Abs(Fix(RADLA))
+        LATITUMIN = Abs(Fix((RADLA - Fix(RADLA)) * 60))
+        LATITUGS = Format(Abs(((((RADLA - Fix(RADLA)) * 60) - Fix((RADLA - Fix(RADLA)) * 60)) * 60)), "00.000")
 
-        szyd = Replace(szyd, ".", ",")
+        LATITUGS = Replace(LATITUGS, ".", ",")
 
-        VLA = Lgpard & "°" & Laad & "'" & szyd & Chr(34) & " S"
-        VLADEC = Lgpard & "°" & Laad & "'" & szyd & Chr(34) & " "
+        VLA = LATITUGRAU & "°" & LATITUMIN & "'" & LATITUGS & Chr(34) & " S"
+        VLADEC = LATITUGRAU & "°" & LATITUMIN & "'" & LATITUGS & Chr(34) & " "
 
     End Sub
 

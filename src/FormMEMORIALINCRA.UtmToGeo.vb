@@ -30,8 +30,8 @@ Partial Public Class FormMEMORIALINCRA
         Dim LONGITUCS As Double
         Dim LONGITUGCM As String
         Dim LONGITUC, LATITUC As Double
-        Dim LG_E, LG_W, LONGITUGS As String
-        Dim LA_N, LA_S, LATITUGS As String
+        Dim LONGITUGRAU, LONGITUMIN, LONGITUGS As String
+        Dim LATITUGRAU, LATITUMIN, LATITUGS As String
         Dim OKCONF As Boolean = True
         LMC_CME = LMC_CME * (-1)
         Dim VERSUL As Boolean = False
@@ -184,8 +184,8 @@ Partial Public Class FormMEMORIALINCRA
         '--------- tUDO EM GRAU, MINUTO E SEGUNDO-----------************************-------------------
         LONGITUC = LONGITU1
 
-        LG_E = Math.Abs(Fix(LONGITUC))
-        LG_W = Math.Abs(Fix((LONGITUC - Fix(LONGITUC)) * 60.0))
+        LONGITUGRAU = Math.Abs(Fix(LONGITUC))
+        LONGITUMIN = Math.Abs(Fix((LONGITUC - Fix(LONGITUC)) * 60.0))
         LONGITUGS = ""
         ' NCDG picks 0 to 6 decimals for the seconds. Any other value leaves the seconds empty.
         If NCDG = 0 Then LONGITUGS = Format$(Math.Abs(((LONGITUC - Fix(LONGITUC)) * 60 - Fix((LONGITUC - Fix(LONGITUC)) * 60)) * 60), "00")
@@ -202,15 +202,15 @@ Partial Public Class FormMEMORIALINCRA
 
         ' The degree and minute parts are absolute values, and the hemisphere is written as " W".
         ' VLODEC shows the same value with a leading "-" instead.
-        VLO = LG_E & "°" & LG_W & "'" & LONGITUGS & Chr(34) & " W"
-        VLODEC = "-" & LG_E & "°" & LG_W & "'" & LONGITUGS & Chr(34) & " "
+        VLO = LONGITUGRAU & "°" & LONGITUMIN & "'" & LONGITUGS & Chr(34) & " W"
+        VLODEC = "-" & LONGITUGRAU & "°" & LONGITUMIN & "'" & LONGITUGS & Chr(34) & " "
         VLOCM = LONGITU1
 
         '----------------------
         VLAD = SG4
         LATITUC = SG4
-        LA_N = Math.Abs(Fix(LATITUC))
-        LA_S = Math.Abs(Fix((LATITUC - Fix(LATITUC)) * 60.0))
+        LATITUGRAU = Math.Abs(Fix(LATITUC))
+        LATITUMIN = Math.Abs(Fix((LATITUC - Fix(LATITUC)) * 60.0))
         LATITUGS = ""
         If NCDG = 0 Then LATITUGS = Format$(Math.Abs(((LATITUC - Fix(LATITUC)) * 60 - Fix((LATITUC - Fix(LATITUC)) * 60)) * 60), "00")
 
@@ -224,10 +224,10 @@ Partial Public Class FormMEMORIALINCRA
         LATITUGS = Replace(LATITUGS, ".", ",")
 
         ' The hemisphere letter comes from ComboBox3. VLADEC carries the sign instead.
-        VLA = LA_N & "°" & LA_S & "'" & LATITUGS & Chr(34) & " " & ComboBox3.Text
+        VLA = LATITUGRAU & "°" & LATITUMIN & "'" & LATITUGS & Chr(34) & " " & ComboBox3.Text
         SINAL = ""
         If LATITUC < 0.0 Then SINAL = "-"
-        VLADEC = SINAL & LA_N & "°" & LA_S & "'" & LATITUGS & Chr(34) & " "
+        VLADEC = SINAL & LATITUGRAU & "°" & LATITUMIN & "'" & LATITUGS & Chr(34) & " "
         VLACM = SG4
     End Sub
 
