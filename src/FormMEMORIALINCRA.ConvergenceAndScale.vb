@@ -23,8 +23,7 @@ Partial Public Class FormMEMORIALINCRA
 #Region "				PROCEDIMENTOS GERAIS DO FormMEMORIALINCRA.VB				"
 
     ''' <summary>
-    ''' Reads PI, which is only assigned in CALCULA_FATOR_ESCALAX. That routine must run first, or
-    ''' PI is 0, m0 is 0 and Mu1 becomes infinite. The results are always labelled S and W.
+    ''' The results are always labelled S and W.
     ''' </summary>
     Private Sub CONVERTE_UTMGEOX()
         'convertendo UTM para LatLong (Elipsoidal - Geodesicas)

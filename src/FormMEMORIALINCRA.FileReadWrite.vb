@@ -8,7 +8,7 @@ Imports Autodesk.AutoCAD.Geometry
 Partial Public Class FormMEMORIALINCRA
     Inherits System.Windows.Forms.Form
 
-#Region " LER_DADOSX "
+#Region " LER_DADOSXVV "
 
     Private Sub LER_DADOSXVV()
 

@@ -27,10 +27,6 @@ Partial Public Class FormMEMORIALINCRA
     ''' first element rather than raising an error.
     ''' </summary>
     Private ILBP As Integer
-    ''' <summary>
-    ''' String fields start as Nothing, not as an empty string. Code that calls members on them
-    ''' before assigning a value throws NullReferenceException.
-    ''' </summary>
     Private X00 As String
     Private XARQD As String
     Private XARQM As String
@@ -72,9 +68,6 @@ Partial Public Class FormMEMORIALINCRA
     Private XFATORK As String
     Private XCONVER As String
     Private XDATUM As String
-    ''' <summary>
-    ''' Boolean fields start as False until code sets them.
-    ''' </summary>
     Private XFLAGVERIFICA As Boolean
     Private XFLAGC As String
     Private XFLAGV As String
@@ -87,9 +80,6 @@ Partial Public Class FormMEMORIALINCRA
     Private NCDS As Integer
     Private FLAGNOVO As Boolean
     Private VSXNFONTE As String
-    ''' <summary>
-    ''' This array is also Nothing until it is sized, the same as the other unbounded arrays above.
-    ''' </summary>
     Private CtrlPos() As ControlPlaces
 
 End Class
